@@ -61,7 +61,7 @@ Module Settings
             'load the document obtained
             Dim StD As XmlDocument
             StD = New XmlDocument
-            StD.Load(CType(FStrm, IO.Stream))
+            If FStrm.Length > 0 Then StD.Load(CType(FStrm, IO.Stream))
 
             Dim StN As XmlNode
             StN = StD.DocumentElement 'this should be Settings
