@@ -66,14 +66,13 @@ Public Class cBackupProcesser
 
     Public Sub Process()
         Try
-            RaiseEvent MessageRaised("Creating the backup folder")
             Dim Dest As String = IO.Path.Combine(m_BackupLocation, m_AppName & " " & Format(Now, "yyyy-MM-dd HH-mm-ss"))
-            IO.Directory.CreateDirectory(Dest)
 
             'the documents folder is skipped when it is not set or not there
+            Dim Docs As String = m_UserDocsLocation.TrimEnd("\"c, "/"c)
             Dim DocFiles() As String = {}
-            If m_UserDocsLocation <> "" AndAlso IO.Directory.Exists(m_UserDocsLocation) Then
-                DocFiles = IO.Directory.GetFiles(m_UserDocsLocation, "*", IO.SearchOption.AllDirectories)
+            If Docs <> "" AndAlso IO.Directory.Exists(Docs) Then
+                DocFiles = IO.Directory.GetFiles(Docs, "*", IO.SearchOption.AllDirectories)
             End If
             RaiseEvent InitPB(0, DocFiles.Length + 2, 0)
 
@@ -83,9 +82,8 @@ Public Class cBackupProcesser
             CopyTo(m_UserSettings, IO.Path.Combine(Dest, IO.Path.GetFileName(m_UserSettings)))
 
             RaiseEvent MessageRaised("Copying the documents")
-            Dim DocsDest As String = IO.Path.Combine(Dest, IO.Path.GetFileName(m_UserDocsLocation.TrimEnd("\"c, "/"c)))
             For Each F As String In DocFiles
-                CopyTo(F, DocsDest & F.Substring(m_UserDocsLocation.TrimEnd("\"c, "/"c).Length))
+                CopyTo(F, IO.Path.Combine(Dest, IO.Path.GetFileName(Docs)) & F.Substring(Docs.Length))
             Next
 
             RaiseEvent MessageRaised("Backup complete")
