@@ -37,15 +37,15 @@ Module Settings
     End Function
 
     ''' <summary>
-    ''' Load throws if US is missing or not well-formed XML. SelectSingleNode takes the first Backup
-    ''' node in document order.
+    ''' An empty US reads as one with no nodes. Load throws if US is missing or not well-formed
+    ''' XML. SelectSingleNode takes the first Backup node in document order.
     ''' </summary>
     Public Function GetBackupLocation(ByVal US As String) As String
         'the locations are stored as sub-nodes
         'get the last entered one
         Dim d As XmlDocument
         d = New XmlDocument
-        d.Load(US)
+        If FileLen(US) > 0 Then d.Load(US)
         GetBackupLocation = GetNodeText(d, "HSDRTI/Locations/Backup")
 
         If GetBackupLocation = "" Then GetBackupLocation = "C:\RTI Backup\"
@@ -122,7 +122,7 @@ Module Settings
         'this is set in the user settings, otherwise default
         Dim d As XmlDocument
         d = New XmlDocument
-        d.Load(US)
+        If FileLen(US) > 0 Then d.Load(US)
         GetDocsLocation = GetNodeText(d, "HSDRTI/Folders/DOCS")
     End Function
     ''' <summary>
@@ -165,7 +165,7 @@ Module Settings
         If Dir(USF) <> "" Then
             Dim d As XmlDocument
             d = New XmlDocument
-            d.Load(USF)
+            If FileLen(USF) > 0 Then d.Load(USF)
 
             Dim n As XmlNode
             n = d.SelectSingleNode("HSDRTI/Locations/Payroll")

@@ -46,6 +46,7 @@ Friend Class ucFolder
             Folder = F.Path
             RaiseEvent FolderChanged(Me, Nothing)
         End If
+        F.Dispose()
         F = Nothing
 
     End Sub

@@ -94,6 +94,15 @@ Public Class BackupModuleTests
         End Using
         Assert.True(Directory.Exists(Path.Combine(Tmp, "Daily")))
         Assert.Equal(Tmp & "\Daily", StoredBackup(US))
+
+        ' an empty settings file is read as the default and then written
+        File.WriteAllText(US, "")
+        Using S As New ucBackupSettings With {.UserSettings = US}, D As New Dialogs
+            Assert.Equal("C:\RTI Backup\", S.UcFolder1.Folder)
+            S.UcFolder1.SetFolder(Tmp, "Weekly")
+            Assert.Empty(D.Said)
+        End Using
+        Assert.Equal(Tmp & "\Weekly", StoredBackup(US))
     End Sub
 
     <Fact>
@@ -121,13 +130,16 @@ Public Class BackupModuleTests
         Assert.Equal(Std, GetPayrollsFileLocation(Tmp, WriteSettings("<HSDRTI><Locations><Payroll Type=""Alt""></Payroll></Locations></HSDRTI>")))
         Assert.Equal(StdPayrollsFile(Tmp & "\"), Std)
 
-        ' no Backup or DOCS node: the default backup folder and no docs
-        Dim US = WriteSettings("<HSDRTI />")
-        Assert.Equal("C:\RTI Backup\", GetBackupLocation(US))
-        Assert.Equal("", GetDocsLocation(US))
+        ' no Backup, DOCS or Payroll node, or an empty file: the defaults
+        For Each Content In {"<HSDRTI />", ""}
+            Dim Empty = WriteSettings(Content)
+            Assert.Equal("C:\RTI Backup\", GetBackupLocation(Empty))
+            Assert.Equal("", GetDocsLocation(Empty))
+            Assert.Equal(Std, GetPayrollsFileLocation(Tmp, Empty))
+        Next
 
         ' another root: the error is shown and the file stays as it was
-        US = WriteSettings("<Other><Locations><Backup>/old</Backup></Locations></Other>")
+        Dim US = WriteSettings("<Other><Locations><Backup>/old</Backup></Locations></Other>")
         Using D As New Dialogs
             SetBackupLocation(US, "/new")
             Assert.Contains("Invalid User Settings File", D.Said.First())
