@@ -22,11 +22,12 @@ Friend Class frmFoldSel
     End Sub
 
     Private Sub BrowseBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowseBtn.Click
-        Dim D As New FolderBrowserDialog
-        D.SelectedPath = txtPath.Text
-        If D.ShowDialog(Me) = DialogResult.OK Then
-            txtPath.Text = D.SelectedPath
-        End If
+        Using D As New FolderBrowserDialog
+            D.SelectedPath = txtPath.Text
+            If D.ShowDialog(Me) = DialogResult.OK Then
+                txtPath.Text = D.SelectedPath
+            End If
+        End Using
     End Sub
 
     Private Sub OKBtn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OKBtn.Click
