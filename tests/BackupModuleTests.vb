@@ -11,12 +11,6 @@ Public Class BackupModuleTests
         Return US
     End Function
 
-    Private Function StoredBackup(ByVal US As String) As String
-        Dim X As New XmlDocument
-        X.Load(US)
-        Return X.SelectSingleNode("HSDRTI/Locations/Backup").InnerText
-    End Function
-
     Private Function RunBackup(ByVal PayrollFile As String, ByVal Said As List(Of String)) As frmBackup
         Dim Docs = Directory.CreateDirectory(Path.Combine(Tmp, "Docs", "Letters")).Parent.FullName
         File.WriteAllText(Path.Combine(Docs, "Note.txt"), "note")
@@ -79,7 +73,7 @@ Public Class BackupModuleTests
             End Using
             Assert.Equal("/new", S.UcFolder1.Folder)
         End Using
-        Assert.Equal("/new", StoredBackup(US))
+        Assert.Equal("/new", GetBackupLocation(US))
         Assert.Equal("/docs", GetDocsLocation(US))
     End Sub
 
@@ -93,7 +87,7 @@ Public Class BackupModuleTests
             Assert.Empty(D.Said)
         End Using
         Assert.True(Directory.Exists(Path.Combine(Tmp, "Daily")))
-        Assert.Equal(Tmp & "\Daily", StoredBackup(US))
+        Assert.Equal(Tmp & "\Daily", GetBackupLocation(US))
 
         ' an empty settings file is read as the default and then written
         File.WriteAllText(US, "")
@@ -102,7 +96,7 @@ Public Class BackupModuleTests
             S.UcFolder1.SetFolder(Tmp, "Weekly")
             Assert.Empty(D.Said)
         End Using
-        Assert.Equal(Tmp & "\Weekly", StoredBackup(US))
+        Assert.Equal(Tmp & "\Weekly", GetBackupLocation(US))
     End Sub
 
     <Fact>
