@@ -61,7 +61,7 @@ Module Settings
             'load the document obtained
             Dim StD As XmlDocument
             StD = New XmlDocument
-            If FStrm.Length > 0 Then StD.Load(CType(FStrm, IO.Stream))
+            If FStrm.Length > 0 Then StD.Load(FStrm)
 
             Dim StN As XmlNode
             StN = StD.DocumentElement 'this should be Settings
@@ -100,7 +100,7 @@ Module Settings
             ' to 0, so Save replaces the old document instead of appending a second root after it.
             FStrm.SetLength(0)
 
-            StD.Save(CType(FStrm, IO.Stream))
+            StD.Save(FStrm)
 
             FStrm.Close()
         Catch exp As Exception
